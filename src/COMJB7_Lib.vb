@@ -33,7 +33,7 @@ Module COMJB7_Lib
     '-------------------------------------------
     Private Const REGENTRY_WORD As String = "Software\Quatevel\jBeijing7\Word"
     Private Const REGENTRY_TITLE As String = "Software\Quatevel\jBeijing7"
-    Private Const REGENTRY As String = "Software\Quatevel\jBeijing7"
+    Friend Const REGENTRY As String = "Software\Quatevel\jBeijing7"
 
     '-------------------------------------------
     '      構 造 体 定 義
@@ -112,6 +112,7 @@ Module COMJB7_Lib
     '   最左のフォントと同じ = True
 
     Public gbCanceled As Boolean
+    Public bBatch As Boolean
     Public oWord As Microsoft.Office.Interop.Word.Application
     Public WordAppName As String
 

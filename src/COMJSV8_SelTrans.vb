@@ -158,9 +158,9 @@ Module COMJSV8_SelTrans
                         WordRange.MoveStart(Microsoft.Office.Interop.Word.WdUnits.wdCharacter, Endpoint)
                     End If
                     Endpoint = 0
-                    For i2 = 1 To Len(strCutString)
+                    For i2 = Len(strCutString) To 1 Step -1
                         If (Mid(strCutString, i2, 1) < " ") Then
-                            Endpoint = i2
+                            Endpoint = Len(strCutString) - i2 + 1
                         Else
                             Exit For
                         End If

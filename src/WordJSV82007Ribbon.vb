@@ -704,12 +704,13 @@ L0:
         End Select
         ' A saved index can be larger than the current table when the language set has changed
         ' since it was saved. For example, 8 saved under case 15 is out of range once case 1
-        ' builds only 2 rows, so it falls back to the first direction. Only nCJ_JCSel is corrected
-        ' here; regDataNew.nCJJC_Sel keeps the out-of-range value until the user picks a direction
-        ' again. A UseLanguage value outside 1 to 17 matches no case, so the tables and
-        ' L_Select_Num keep whatever they held, and this check still forces 1.
+        ' builds only 2 rows, so it falls back to the first direction, both for the button and in
+        ' regDataNew.nCJJC_Sel, which the translation reads. A UseLanguage value outside 1 to 17
+        ' matches no case, so the tables and L_Select_Num keep whatever they held, and this check
+        ' still forces 1.
         If nCJ_JCSel < 1 Or nCJ_JCSel > L_Select_Num Then
             nCJ_JCSel = 1
+            regDataNew.nCJJC_Sel = nCJ_JCSel
         End If
         ' After the check above the index lies within 1 to L_Select_Num, so the label shows one of
         ' the rows just filled.
