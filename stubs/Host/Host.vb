@@ -33,7 +33,7 @@ Module Host
         For Each item As RibbonButton In group.Items.OfType(Of RibbonButton)()
             Dim b As New Button With {.Image = item.Image, .TextImageRelation = TextImageRelation.ImageAboveText, .Size = New Size(140, 76)}
             AddHandler b.Click, Sub()
-                                    word.ActiveWindow.Selection.SetRange(page.SelectionStart, page.SelectionStart + page.SelectionLength)
+                                    word.ActiveWindow.Selection.SetRange(page.SelectionStart, page.SelectionStart + page.SelectedText.Length)
                                     item.PerformClick()
                                     refresh()
                                 End Sub
