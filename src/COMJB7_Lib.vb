@@ -41,7 +41,8 @@ Module COMJB7_Lib
     Public Structure RegData
         ''' <summary>
         ''' User preferences stored as strings under REGENTRY_WORD. Booleans are written as "True"
-        ''' or "False", and RegLoad treats anything other than exactly "True" as False.
+        ''' or "False", and RegLoad treats a value other than exactly "True" as False; an absent
+        ''' value keeps the RegInit default.
         ''' </summary>
         Dim bCreateBook As Boolean
         Dim bCreateSheet As Boolean
@@ -312,63 +313,67 @@ SUBERR:
         bRet = JL4RegReadString("CREATE_NEW_SHEET", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
         If (StrComp(strData, "True") = 0) Then
             regDataOld.bCreateSheet = True
-        Else
+        ElseIf (bRet = True) Then
             regDataOld.bCreateSheet = False
         End If
 
         bRet = JL4RegReadString("SELECTION_TO_CLIPBOARD", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
         If (StrComp(strData, "True") = 0) Then
             regDataOld.bSelToClipboard = True
-        Else
+        ElseIf (bRet = True) Then
             regDataOld.bSelToClipboard = False
         End If
 
         bRet = JL4RegReadString("DISPLAY_ALERT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
         If (StrComp(strData, "True") = 0) Then
             regDataOld.bDisplayAlert = True
-        Else
+        ElseIf (bRet = True) Then
             regDataOld.bDisplayAlert = False
         End If
 
         bRet = JL4RegReadString("DISPLAY_COMPLETE_MESSAGE", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
         If (StrComp(strData, "True") = 0) Then
             regDataOld.bDisplayCompleteMessage = True
-        Else
+        ElseIf (bRet = True) Then
             regDataOld.bDisplayCompleteMessage = False
         End If
 
         bRet = JL4RegReadString("CJJC_SELECT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
-        ' Val of a missing or non-numeric value gives 0. For example "" gives 0 and "2" gives 2.
-        regDataOld.nCJJC_Sel = Val(strData)
+        ' A missing value keeps the default. Val of a non-numeric value gives 0, and "2" gives 2.
+        If (bRet = True) Then regDataOld.nCJJC_Sel = Val(strData)
 
         bRet = JL4RegReadString("SCREEN_CUT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
         If (StrComp(strData, "True") = 0) Then
             regDataOld.bScreenCut = True
-        Else
+        ElseIf (bRet = True) Then
             regDataOld.bScreenCut = False
         End If
 
         bRet = JL4RegReadString("FENOTES", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
         If (StrComp(strData, "True") = 0) Then
             regDataOld.bFENotes = True
-        Else
+        ElseIf (bRet = True) Then
             regDataOld.bFENotes = False
         End If
 
         bRet = JL4RegReadString("FONTSIZEREFLEX", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
         If (StrComp(strData, "True") = 0) Then
             regDataOld.bFSReflex = True
-        Else
+        ElseIf (bRet = True) Then
             regDataOld.bFSReflex = False
         End If
 
-        ' These reads write straight into regDataOld. If the subkey exists but a font value is
-        ' absent, the default font is replaced by "".
-        bRet = JL4RegReadString("GBFONT", regDataOld.szGBFont, HKEY_CURRENT_USER, REGENTRY_WORD)
-        bRet = JL4RegReadString("B5FONT", regDataOld.szBIG5Font, HKEY_CURRENT_USER, REGENTRY_WORD)
-        bRet = JL4RegReadString("SJISFONT", regDataOld.szSJISFont, HKEY_CURRENT_USER, REGENTRY_WORD)
-        bRet = JL4RegReadString("ENGLISHFONT", regDataOld.szEnglishFont, HKEY_CURRENT_USER, REGENTRY_WORD)
-        bRet = JL4RegReadString("KSFONT", regDataOld.szKoreanFont, HKEY_CURRENT_USER, REGENTRY_WORD)
+        ' A font value that is absent keeps the default font.
+        bRet = JL4RegReadString("GBFONT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
+        If (bRet = True) Then regDataOld.szGBFont = strData
+        bRet = JL4RegReadString("B5FONT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
+        If (bRet = True) Then regDataOld.szBIG5Font = strData
+        bRet = JL4RegReadString("SJISFONT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
+        If (bRet = True) Then regDataOld.szSJISFont = strData
+        bRet = JL4RegReadString("ENGLISHFONT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
+        If (bRet = True) Then regDataOld.szEnglishFont = strData
+        bRet = JL4RegReadString("KSFONT", strData, HKEY_CURRENT_USER, REGENTRY_WORD)
+        If (bRet = True) Then regDataOld.szKoreanFont = strData
 
         RegLoad = True
     End Function
@@ -428,11 +433,11 @@ SUBERR:
         Dim strData As String
         Dim nData As Integer
 
-        ' The "1" survives only if the read raises an error. A missing key or value leaves strData
-        ' as "", which Val turns into 0.
-        strData = "1"
+        ' A missing key or value gives the default, 1.
+        strData = ""
+        nData = 1
         bRet = JL4RegReadString("UseLanguage", strData, HKEY_CURRENT_USER, REGENTRY)
-        nData = Val(strData)
+        If (bRet = True) Then nData = Val(strData)
         Return nData
     End Function
 

@@ -53,7 +53,7 @@ Module COMJSV8_SelTrans
         End If
 
         ' From here on, errors are skipped silently, so a failing interop or engine call does not
-        ' stop the loop.
+        ' stop the loop, except from the copy to the read-back of an in-place segment.
         On Error Resume Next
 
         REM --------------------------------------------------
@@ -177,7 +177,9 @@ Module COMJSV8_SelTrans
                     hr = JSWordKjdllState(L_Select(regDataNew.nCJJC_Sel), "Set", "ClipTransInvoke", 1)
 
                     ' The segment goes to the engine through the clipboard, and the translated
-                    ' text is read back from the clipboard.
+                    ' text is read back from the clipboard. In place, a failed step from here to
+                    ' the read-back is handled like an engine failure.
+                    Err.Clear()
                     WordRange.Copy()
                     If regDataNew.bSelToClipboard = True Then
                         'クリップボードにまるごと上書き
@@ -198,6 +200,10 @@ Module COMJSV8_SelTrans
                             Dim i3 As Integer
                             Dim sCopyBuf As String
                             sCopyBuf = My.Computer.Clipboard.GetText()
+                            If Err.Number <> 0 Then
+                                WordRange.Font.Italic = True
+                                GoTo EndTrans
+                            End If
 
                             For i3 = 1 To Len(sCopyBuf)
                                 ' LF becomes a vertical tab (a manual line break in Word) and CR

@@ -22,7 +22,7 @@ L0:
     ''' button label.
     ''' </summary>
     Private Sub WordJSV82007Ribbon_Load(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonUIEventArgs) Handles Me.Load
-        ' Any error from here on jumps to L0 and ends the load with no message. For example, a
+        ' Any error from here on jumps to L0, which shows it and ends the load. For example, a
         ' failure in RegLoad leaves the tables unfilled and the direction label at its designer
         ' text.
         On Error GoTo L0
@@ -31,6 +31,8 @@ L0:
         'アドイン起動
 
         JSWordStart()
+        ' regInit first gives every setting its default, which RegLoad keeps where a value is absent.
+        regInit()
         ' When RegLoad returns False, regInit runs and regSave writes the record at once, so a
         ' missing record is created on first load rather than only at close. Both branches leave
         ' regDataNew taken from regDataOld, and the rest of this handler reads regDataNew,
@@ -721,7 +723,9 @@ L0:
         ' Reached only when every step above succeeded. -2147483647 equals &H80000001, which is
         ' HKEY_CURRENT_USER in the Windows registry API.
         JL4RegWriteString("TransPreParations", "GO", -2147483647L, "Software\Quatevel\jBeijing7\WORD")
+        Exit Sub
 L0:
+        MsgBox(Err.Description)
     End Sub
     '-----------------------------------------------------------------------------
     '  サブルーチン名：'翻訳方向コンボボックス設定des
@@ -746,18 +750,19 @@ L0:
 
             TransMethodBtn.Label = L_Select_Str(nCJ_JCSel) ''ユーザーの選択の通りに「翻訳方向コンボボックス」を設定する。
         End If
+        TMSelDlg.Dispose()
 L0:
     End Sub
     '-----------------------------------------------------------------------------
     '  サブルーチン名：'全文翻訳ボタンのコード（区切り）
     '-----------------------------------------------------------------------------
     Private Sub ALLTransBTN_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles ALLTransBTN.Click
-        ' Full translation is wrapped in Try with an empty Catch, while the other buttons use On
-        ' Error. In both styles a failure ends the click with no message to the user.
+        ' Full translation is wrapped in Try, while range translation uses On Error. Both end a
+        ' failed click with a message to the user.
         Try
             Call COMJB7_AllTrans.Main()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -768,9 +773,11 @@ L0:
         On Error GoTo L0
 
 
-        ' Any error from range translation jumps to L0 and is not reported.
+        ' Any error from range translation jumps to L0, which shows it.
         Call COMJSV8_SelTrans.Main()
+        Exit Sub
 L0:
+        MsgBox(Err.Description)
     End Sub
     '-----------------------------------------------------------------------------
     '  サブルーチン名：'環境設定ボタンのコード（区切り）
@@ -784,6 +791,7 @@ L0:
         Dim EnvSetDlg As COMJB7_EnvDialog = New COMJB7_EnvDialog() ''JB7環境設定を行っておく。
 
         EnvSetDlg.ShowDialog()
+        EnvSetDlg.Dispose()
 L0:
     End Sub
 End Class

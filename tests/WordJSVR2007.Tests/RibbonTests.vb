@@ -10,6 +10,11 @@ Public Class RibbonTests
         Assert.Equal(regDataOld, saved)
         Assert.Equal(Title, ribbon.COMJSVRAddin.Label)
         Assert.Equal("英語→日本語", ribbon.TransMethodBtn.Label.Trim())
+
+        ' Without a language set the first, 英語, is taken.
+        Microsoft.Win32.Registry.CurrentUser.OpenSubKey(REGENTRY, True).DeleteValue("UseLanguage")
+        ribbon.RaiseLoad()
+        Assert.Equal(2, L_Select_Num)
     End Sub
 
     <Fact>
