@@ -4,33 +4,32 @@
 ''' </summary>
 Module COMJSV8_SelTrans
     Sub Main()
-        Dim nPage As Long
-        Dim nPageMax As Long
+        Dim nPara As Long
+        Dim nParaMax As Long
         Dim bParaChange As Boolean
         Dim bTransDone As Boolean
         Dim nShapeCount As Long
-        Dim sLen As Long
+        Dim EndPara As Integer
 
         Dim ParaRange As Microsoft.Office.Interop.Word.Range
         Dim WordRange As Microsoft.Office.Interop.Word.Range
-        Dim RangeStart As Long
-        Dim RangeEnd As Long
+        Dim RangeStart As Integer
+        Dim RangeEnd As Integer
         Dim CopyRange As Microsoft.Office.Interop.Word.Range
-        Dim Endpoint As Object
+        Dim nTrim As Integer
 
         Dim strCutString As String
         '各翻訳機能共有ダイアログ
-        Dim WordData As New COMJB7_AssertDialog
+        Dim formAssert As New COMJB7_AssertDialog
         '翻訳経過ダイアログ
         Dim formTransKeika As New COMJB7_TransKeikaDlg
         '翻訳完了ダイアログ
-        Dim TransComband As New COMJB7_CompleteDialog
+        Dim formComplete As New COMJB7_CompleteDialog
 
         Dim i1 As Long
         Dim i2 As Integer
-        Dim StartPara As Long
+        Dim StartPara As Integer
 
-        Dim hr As Long
         Dim lRet As Long
 
         On Error GoTo ENDsub
@@ -45,7 +44,7 @@ Module COMJSV8_SelTrans
         ' gbCanceled is checked after it closes.
         If regDataNew.bSelToClipboard = False Then
             If regDataNew.bDisplayAlert = True Then
-                WordData.ShowDialog()
+                formAssert.ShowDialog()
                 If gbCanceled = True Then
                     GoTo ENDsub
                 End If
@@ -63,22 +62,22 @@ Module COMJSV8_SelTrans
         ' In clipboard mode the whole selection is one unit. Otherwise there is one pass per
         ' paragraph.
         If regDataNew.bSelToClipboard = True Then
-            nPageMax = 1
+            nParaMax = 1
         Else
-            nPageMax = CopyRange.Paragraphs.Count
+            nParaMax = CopyRange.Paragraphs.Count
         End If
-        hr = JSWordKjdllState(L_Select(regDataNew.nCJJC_Sel), "Set", "MutexTrans", 1000)
+        JSWordKjdllState(L_Select(regDataNew.nCJJC_Sel), "Set", "MutexTrans", 1000)
 
         JSWordAppInitial(L_Select(regDataNew.nCJJC_Sel), 1)
         formTransKeika.Show()
 
         bTransDone = False
-        nPage = 0
+        nPara = 0
         REM-------------------------------------------------
         REM 段落のループ開始です
         REM-------------------------------------------------
-        While nPage < nPageMax
-            nPage = nPage + 1
+        While nPara < nParaMax
+            nPara = nPara + 1
             ' DoEvents lets the progress form handle a cancel click. The flag is checked once per
             ' paragraph, so a paragraph already started is finished first.
             System.Windows.Forms.Application.DoEvents()
@@ -90,18 +89,18 @@ Module COMJSV8_SelTrans
             If regDataNew.bSelToClipboard = True Then
                 ParaRange = CopyRange
             Else
-                If nPageMax = 1 Then
+                If nParaMax = 1 Then
                     ParaRange = CopyRange
-                ElseIf nPage = nPageMax Then
+                ElseIf nPara = nParaMax Then
                     ParaRange = CopyRange
-                    ParaRange.SetRange(ParaRange.Paragraphs.Item(nPage).Range.Start, ParaRange.End)
+                    ParaRange.SetRange(ParaRange.Paragraphs.Item(nPara).Range.Start, ParaRange.End)
                 Else
-                    ParaRange = CopyRange.Paragraphs.Item(nPage).Range
+                    ParaRange = CopyRange.Paragraphs.Item(nPara).Range
                 End If
             End If
 
             StartPara = ParaRange.Start
-            sLen = ParaRange.End
+            EndPara = ParaRange.End
 
             nShapeCount = ParaRange.InlineShapes.Count
             bParaChange = False
@@ -114,25 +113,24 @@ Module COMJSV8_SelTrans
             For i1 = nShapeCount To 0 Step -1
                 If (bParaChange = True) Then
                     If i1 = 0 Then
-                        ' RangeEnd holds the segment start and RangeStart holds its end. For
-                        ' example, with 2 shapes: i1=2 covers the end of shape 2 to the paragraph
-                        ' end, i1=1 covers shape 1 to shape 2, and i1=0 covers the paragraph start
-                        ' to shape 1.
-                        RangeEnd = ParaRange.Start
-                        RangeStart = ParaRange.InlineShapes.Item(i1 + 1).Range.Start
+                        ' For example, with 2 shapes: i1=2 covers the end of shape 2 to the
+                        ' paragraph end, i1=1 covers shape 1 to shape 2, and i1=0 covers the
+                        ' paragraph start to shape 1.
+                        RangeStart = ParaRange.Start
+                        RangeEnd = ParaRange.InlineShapes.Item(i1 + 1).Range.Start
                     Else
-                        RangeEnd = ParaRange.InlineShapes.Item(i1).Range.End
+                        RangeStart = ParaRange.InlineShapes.Item(i1).Range.End
                         If i1 < nShapeCount Then
-                            RangeStart = ParaRange.InlineShapes.Item(i1 + 1).Range.Start
+                            RangeEnd = ParaRange.InlineShapes.Item(i1 + 1).Range.Start
                         Else
-                            RangeStart = ParaRange.End
+                            RangeEnd = ParaRange.End
                         End If
                     End If
                     ' WordRange and ParaRange refer to the same Range object, so SetRange also
                     ' moves ParaRange. The SetRange after CONTINUE_ForNext restores it before the
                     ' next segment.
                     WordRange = ParaRange
-                    WordRange.SetRange(CInt(RangeEnd), CInt(RangeStart))
+                    WordRange.SetRange(RangeStart, RangeEnd)
                 Else
                     WordRange = ParaRange
                 End If
@@ -144,29 +142,29 @@ Module COMJSV8_SelTrans
                 ' a bare paragraph mark, is skipped.
                 If (Len(strCutString) <= 2) And (Left(strCutString, 1) < " ") Then
                 Else
-                    Endpoint = 0
+                    nTrim = 0
                     '段落始まりの半角スペース、改行、隠し文字の除去処理
                     For i2 = 1 To Len(strCutString)
                         If (Mid(strCutString, i2, 1) < " ") Then
-                            Endpoint = i2
+                            nTrim = i2
                         Else
                             Exit For
                         End If
                     Next
                     WordRange.TextRetrievalMode.IncludeHiddenText = True
-                    If CBool(Endpoint) Then
-                        WordRange.MoveStart(Microsoft.Office.Interop.Word.WdUnits.wdCharacter, Endpoint)
+                    If (nTrim > 0) Then
+                        WordRange.MoveStart(Microsoft.Office.Interop.Word.WdUnits.wdCharacter, nTrim)
                     End If
-                    Endpoint = 0
+                    nTrim = 0
                     For i2 = Len(strCutString) To 1 Step -1
                         If (Mid(strCutString, i2, 1) < " ") Then
-                            Endpoint = Len(strCutString) - i2 + 1
+                            nTrim = Len(strCutString) - i2 + 1
                         Else
                             Exit For
                         End If
                     Next
-                    If (Endpoint > 0) Then
-                        WordRange.MoveEnd(Microsoft.Office.Interop.Word.WdUnits.wdCharacter, -Endpoint)
+                    If (nTrim > 0) Then
+                        WordRange.MoveEnd(Microsoft.Office.Interop.Word.WdUnits.wdCharacter, -nTrim)
                     End If
                     WordRange.TextRetrievalMode.IncludeHiddenText = False
                     strCutString = WordRange.Text
@@ -174,7 +172,7 @@ Module COMJSV8_SelTrans
                     If strCutString = "" Then
                         GoTo CONTINUE_ForNext
                     End If
-                    hr = JSWordKjdllState(L_Select(regDataNew.nCJJC_Sel), "Set", "ClipTransInvoke", 1)
+                    JSWordKjdllState(L_Select(regDataNew.nCJJC_Sel), "Set", "ClipTransInvoke", 1)
 
                     ' The segment goes to the engine through the clipboard, and the translated
                     ' text is read back from the clipboard. In place, a failed step from here to
@@ -189,10 +187,10 @@ Module COMJSV8_SelTrans
                         bTransDone = True
                     Else
 
-                        ' In Word, Hidden is -1 when the text is hidden and 9999999 when the
+                        ' In Word, Hidden is -1 when the text is hidden and wdUndefined when the
                         ' setting is mixed. The text is already on the clipboard when the range is
                         ' deleted.
-                        If WordRange.Characters(1).Font.Hidden = 9999999 Or WordRange.Characters(1).Font.Hidden = -1 Then
+                        If WordRange.Characters(1).Font.Hidden = Microsoft.Office.Interop.Word.WdConstants.wdUndefined Or WordRange.Characters(1).Font.Hidden = -1 Then
                             WordRange.Delete()
                         End If
                         lRet = JSWordClipTransClip(L_Select(regDataNew.nCJJC_Sel), 0, 1)
@@ -249,27 +247,27 @@ CONTINUE_ForNext:
                 REM 段落のループのおわり
                 REM-------------------------------------------------
 
-                ParaRange.SetRange(CInt(StartPara), CInt(sLen))
+                ParaRange.SetRange(StartPara, EndPara)
             Next i1
 
         End While
 EndTrans:
         ' The engine is closed after a normal finish, a cancel, or a failure.
-        lRet = JSWordClose(L_Select(regDataNew.nCJJC_Sel))
+        JSWordClose(L_Select(regDataNew.nCJJC_Sel))
         formTransKeika.Atoshimatu()
         ' The completion dialog is shown only in clipboard mode, after a successful translation,
         ' and when the option is on.
         If regDataNew.bSelToClipboard = True Then
             If bTransDone = True Then
                 If regDataNew.bDisplayCompleteMessage = True Then
-                    TransComband.ShowDialog()
+                    formComplete.ShowDialog()
                 End If
             End If
         End If
 
 ENDsub:
         ' This runs on every exit path, pairing with the MutexTrans "Set" made before translation.
-        hr = JSWordKjdllState(L_Select(regDataNew.nCJJC_Sel), "Get", "MutexTrans", 0)
+        JSWordKjdllState(L_Select(regDataNew.nCJJC_Sel), "Get", "MutexTrans", 0)
 
     End Sub
 End Module

@@ -11,6 +11,11 @@ Namespace Microsoft.Office.Interop.Word
         wdCharacter = 1
     End Enum
 
+    Public Enum WdConstants
+        ''' <summary>What Word answers for a setting that differs across the range.</summary>
+        wdUndefined = 9999999
+    End Enum
+
     Public Class Application
         Public ReadOnly Documents As New Documents()
 
@@ -292,7 +297,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Public Property LanguageID As Integer
             Get
-                Return CInt(If(Common(Function(f) f.LanguageID), Font.wdUndefined))
+                Return CInt(If(Common(Function(f) f.LanguageID), WdConstants.wdUndefined))
             End Get
             Set(ByVal value As Integer)
                 Apply(Sub(f) f.LanguageID = value)
@@ -301,7 +306,7 @@ Namespace Microsoft.Office.Interop.Word
 
         Public Property LanguageIDFarEast As Integer
             Get
-                Return CInt(If(Common(Function(f) f.LanguageIDFarEast), Font.wdUndefined))
+                Return CInt(If(Common(Function(f) f.LanguageIDFarEast), WdConstants.wdUndefined))
             End Get
             Set(ByVal value As Integer)
                 Apply(Sub(f) f.LanguageIDFarEast = value)
@@ -327,8 +332,6 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class Font
-        ''' <summary>What Word answers for a setting that differs across the range.</summary>
-        Friend Const wdUndefined As Integer = 9999999
         Private ReadOnly mRange As Range
 
         Friend Sub New(ByVal r As Range)
@@ -373,7 +376,7 @@ Namespace Microsoft.Office.Interop.Word
         End Property
 
         Private Shared Function Flag(ByVal value As Object) As Integer
-            If value Is Nothing Then Return wdUndefined
+            If value Is Nothing Then Return WdConstants.wdUndefined
             Return If(CBool(value), -1, 0)
         End Function
     End Class
