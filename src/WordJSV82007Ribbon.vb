@@ -7,13 +7,13 @@ Partial Public Class WordJSV82007Ribbon
     ''' stopped.
     ''' </summary>
     Private Sub WordJSV82007Ribbon_Close(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Close
-        ' An error in regSave jumps straight to L0, so JSWordEnd does not run in that case; a step
-        ' added between the two calls has the same effect if it fails.
-        On Error GoTo L0
+        ' An error in RegSave jumps straight to SUBERR, so JSWordEnd does not run in that case; a
+        ' step added between the two calls has the same effect if it fails.
+        On Error GoTo SUBERR
         'アドイン終了
-        regSave() ''2016/08/05
+        RegSave() ''2016/08/05
         JSWordEnd()
-L0:
+SUBERR:
     End Sub
 
     ''' <summary>
@@ -22,25 +22,25 @@ L0:
     ''' button label.
     ''' </summary>
     Private Sub WordJSV82007Ribbon_Load(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonUIEventArgs) Handles Me.Load
-        ' Any error from here on jumps to L0, which shows it and ends the load. For example, a
+        ' Any error from here on jumps to SUBERR, which shows it and ends the load. For example, a
         ' failure in RegLoad leaves the tables unfilled and the direction label at its designer
         ' text.
-        On Error GoTo L0
+        On Error GoTo SUBERR
         ' Reset on every load, before the engine is started.
         bBatch = False
         'アドイン起動
 
         JSWordStart()
-        ' regInit first gives every setting its default, which RegLoad keeps where a value is absent.
-        regInit()
-        ' When RegLoad returns False, regInit runs and regSave writes the record at once, so a
+        ' RegInit first gives every setting its default, which RegLoad keeps where a value is absent.
+        RegInit()
+        ' When RegLoad returns False, RegInit runs and RegSave writes the record at once, so a
         ' missing record is created on first load rather than only at close. Both branches leave
         ' regDataNew taken from regDataOld, and the rest of this handler reads regDataNew,
         ' including the fonts in every case below.
         If RegLoad() = False Then
-            regInit()
+            RegInit()
             regDataNew = regDataOld
-            regSave()
+            RegSave()
         Else
             regDataNew = regDataOld
         End If
@@ -720,11 +720,10 @@ L0:
 
 
 
-        ' Reached only when every step above succeeded. -2147483647 equals &H80000001, which is
-        ' HKEY_CURRENT_USER in the Windows registry API.
-        JL4RegWriteString("TransPreParations", "GO", -2147483647L, "Software\Quatevel\jBeijing7\WORD")
+        ' Reached only when every step above succeeded.
+        JL4RegWriteString("TransPreParations", "GO", HKEY_CURRENT_USER, "Software\Quatevel\jBeijing7\WORD")
         Exit Sub
-L0:
+SUBERR:
         MsgBox(Err.Description)
     End Sub
     '-----------------------------------------------------------------------------
@@ -733,7 +732,7 @@ L0:
     Private Sub TransMethodBtn_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles TransMethodBtn.Click
         ' Shows the direction list modally and applies the pick only on OK; Cancel leaves the
         ' current direction unchanged.
-        On Error GoTo L0
+        On Error GoTo SUBERR
 
         Dim TMSelDlg As COMJB7_TMSel = New COMJB7_TMSel() ''JB7翻訳方向の選択のためのフォームを表示する。
 
@@ -744,14 +743,14 @@ L0:
             ' row becomes direction 1. The mapping holds only while the list rows are in table
             ' order.
             nCJ_JCSel = TMSelDlg.TMListBox.SelectedIndex + 1
-            ' Stored in regDataNew so that regSave at close persists the choice; until then it
+            ' Stored in regDataNew so that RegSave at close persists the choice; until then it
             ' lives only in memory.
             regDataNew.nCJJC_Sel = nCJ_JCSel
 
             TransMethodBtn.Label = L_Select_Str(nCJ_JCSel) ''ユーザーの選択の通りに「翻訳方向コンボボックス」を設定する。
         End If
         TMSelDlg.Dispose()
-L0:
+SUBERR:
     End Sub
     '-----------------------------------------------------------------------------
     '  サブルーチン名：'全文翻訳ボタンのコード（区切り）
@@ -770,20 +769,20 @@ L0:
     '  サブルーチン名：'選択範囲翻訳ボタンのコード（区切り）
     '-----------------------------------------------------------------------------
     Private Sub SelTransBTN_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles SelTransBTN.Click
-        On Error GoTo L0
+        On Error GoTo SUBERR
 
 
-        ' Any error from range translation jumps to L0, which shows it.
+        ' Any error from range translation jumps to SUBERR, which shows it.
         Call COMJSV8_SelTrans.Main()
         Exit Sub
-L0:
+SUBERR:
         MsgBox(Err.Description)
     End Sub
     '-----------------------------------------------------------------------------
     '  サブルーチン名：'環境設定ボタンのコード（区切り）
     '-----------------------------------------------------------------------------
     Private Sub EnvSettingBTN_Click(ByVal sender As Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles EnvSettingBTN.Click
-        On Error GoTo L0
+        On Error GoTo SUBERR
 
 
         ' The settings dialog is modal. Nothing here reads its result or rebuilds the direction
@@ -792,6 +791,6 @@ L0:
 
         EnvSetDlg.ShowDialog()
         EnvSetDlg.Dispose()
-L0:
+SUBERR:
     End Sub
 End Class
