@@ -5,7 +5,7 @@
 Public Class COMJB7_TMSel
 
     Private Sub COMJB7_TMSel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        For i As Integer = 1 To CInt(L_Select_Num)
+        For i As Integer = 1 To L_Select_Num
             TMListBox.Items.Add(L_Select_Str(i))
         Next
         If nCJ_JCSel <= TMListBox.Items.Count Then
