@@ -33,12 +33,11 @@ SUBERR:
         JSWordStart()
         ' RegInit first gives every setting its default, which RegLoad keeps where a value is absent.
         RegInit()
-        ' When RegLoad returns False, RegInit runs and RegSave writes the record at once, so a
-        ' missing record is created on first load rather than only at close. Both branches leave
-        ' regDataNew taken from regDataOld, and the rest of this handler reads regDataNew,
-        ' including the fonts in every case below.
+        ' When RegLoad returns False, RegSave writes the defaults at once, so a missing record is
+        ' created on first load rather than only at close. Both branches leave regDataNew taken
+        ' from regDataOld, and the rest of this handler reads regDataNew, including the fonts in
+        ' every case below.
         If RegLoad() = False Then
-            RegInit()
             regDataNew = regDataOld
             RegSave()
         Else
